@@ -95,9 +95,9 @@ Public Class Form1
         Dim proc2 As New Process()
         proc2.StartInfo.FileName = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) + "\stuff\ctf.exe"
         proc2.StartInfo.WorkingDirectory = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
-        ' "temp\" is relative to the working directory set above, so it points at the same folder
-        ' as tempDir.
-        proc2.StartInfo.Arguments = "-o """ & savePath & """ -p """ & basePtfTBox.Text & """ -s 500 temp\"
+        ' "temp" is relative to the working directory set above, so it points at the same folder
+        ' as tempDir; it ends in no backslash, which Mono would take for an unfinished escape.
+        proc2.StartInfo.Arguments = "-o """ & savePath & """ -p """ & basePtfTBox.Text & """ -s 500 temp"
         proc2.StartInfo.UseShellExecute = False
         proc2.StartInfo.RedirectStandardOutput = True
         proc2.StartInfo.CreateNoWindow = True
@@ -132,7 +132,7 @@ Public Class Form1
             fontTBox.Text = Path.GetFullPath("ltn0.pgf")
             fontTBox.SelectionStart = fontTBox.Text.Length
         End If
-        If Directory.Exists("resource\") Then
+        If Directory.Exists("resource") Then
             ResourceTBox.Text = Path.GetFullPath("resource\")
             ResourceTBox.SelectionStart = ResourceTBox.Text.Length
         End If
