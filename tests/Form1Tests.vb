@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Drives Form1 in this process. Mono's dialogs and message boxes are forms in
-' Application.OpenForms, so a timer answers the first one that opens.
+' Application.OpenForms, so a timer answers each one as it opens.
 Public Class Form1Tests
     Implements IDisposable
     Private ReadOnly form As New Form1()
@@ -10,7 +10,8 @@ Public Class Form1Tests
         form.Dispose()
     End Sub
 
-    Private Shared Function NewFolder(ByVal withFiles As Boolean) As String
+    ' A new working folder, with base.ptf, ltn0.pgf and resource/ when withFiles is set.
+    Friend Shared Function NewFolder(ByVal withFiles As Boolean) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(dir)
         If withFiles Then
@@ -50,7 +51,7 @@ Public Class Form1Tests
     End Sub
 
     Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
-        Return parent.Controls.OfType(Of T)().First(Function(c) text Is Nothing OrElse c.Text = text)
+        Return parent.Controls.OfType(Of T)().First(Function(c) c.Text = text)
     End Function
 
     ' Mono's message box keeps its text in a private field.

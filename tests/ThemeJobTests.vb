@@ -17,13 +17,11 @@ Public Class ThemeJobTests
     <Fact>
     Public Sub KompilujMotywBuildsTheThemeFile()
         Dim appDir As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "bin"), Path.Combine("src", "bin"))
-        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim dir As String = Form1Tests.NewFolder(True)
         For Each name In {"a", "b"}
             Directory.CreateDirectory(Path.Combine(dir, "resource", name))
             File.WriteAllText(Path.Combine(dir, "resource", name, name & ".xml"), "<RcoFile><" & name & "/></RcoFile>")
         Next
-        File.WriteAllText(Path.Combine(dir, "base.ptf"), "ptf")
-        File.WriteAllText(Path.Combine(dir, "ltn0.pgf"), "pgf")
         Dim theme As String = Path.Combine(dir, "theme.ctf")
         Dim start As New ProcessStartInfo("mono", """" & Path.Combine(appDir, "PSPXMBTranslTool.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = dir}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
