@@ -63,12 +63,13 @@ Public Class Form1
             proc1.StartInfo.CreateNoWindow = True
             print("--Kompilowanie " & Path.GetFileName(dir) & ".xml")
             proc1.Start()
-            ' Each compile finishes before the next starts, so every .rco exists before the copy
-            ' step.
-            proc1.WaitForExit()
+            ' The output is read to its end before the wait, so a full pipe can't block the tool.
             Using streamReader1 As System.IO.StreamReader = proc1.StandardOutput
                 Dim output1 As String = streamReader1.ReadToEnd()
             End Using
+            ' Each compile finishes before the next starts, so every .rco exists before the copy
+            ' step.
+            proc1.WaitForExit()
         Next
 
         print("-Kopiuję rco do temp motywu...")
@@ -102,11 +103,11 @@ Public Class Form1
         proc2.StartInfo.RedirectStandardOutput = True
         proc2.StartInfo.CreateNoWindow = True
         proc2.Start()
-        proc2.WaitForExit()
         Dim output As String
         Using streamReader As System.IO.StreamReader = proc2.StandardOutput
             output = streamReader.ReadToEnd()
         End Using
+        proc2.WaitForExit()
         print(output)
         print("-Poprawiam nagłówek .ctf...")
         ' Runs only after ctf.exe has exited, because the tool writes this file. Nine bytes

@@ -14,13 +14,20 @@ Public Class ThemeJobTests
         Return Xdotool("search --sync --onlyvisible --pid " & app.Id & " --name """ & title & """").Split(ControlChars.Lf).Last()
     End Function
 
-    <Fact>
-    Public Sub KompilujMotywBuildsTheThemeFile()
+    ' built: .rco files already in the resource folder, with long names, so that ctf's list of what
+    ' it packs is more than a pipe holds.
+    <Theory>
+    <InlineData(0)>
+    <InlineData(300)>
+    Public Sub KompilujMotywBuildsTheThemeFile(ByVal built As Integer)
         Dim appDir As String = AppDomain.CurrentDomain.BaseDirectory.Replace(Path.Combine("tests", "bin"), Path.Combine("src", "bin"))
         Dim dir As String = Form1Tests.NewFolder(True)
         For Each name In {"a", "b"}
             Directory.CreateDirectory(Path.Combine(dir, "resource", name))
             File.WriteAllText(Path.Combine(dir, "resource", name, name & ".xml"), "<RcoFile><" & name & "/></RcoFile>")
+        Next
+        For i As Integer = 1 To built
+            File.WriteAllText(Path.Combine(dir, "resource", New String("r"c, 200) & i & ".rco"), "rco")
         Next
         Dim theme As String = Path.Combine(dir, "theme.ctf")
         Dim start As New ProcessStartInfo("mono", """" & Path.Combine(appDir, "PSPXMBTranslTool.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = dir}
