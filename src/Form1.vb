@@ -19,9 +19,7 @@ Public Class Form1
         bytes = data.Split("-")
         w.Seek(offset, SeekOrigin.Begin)
         For Each s As String In bytes
-            Dim c As Integer
-            c = Convert.ToInt32(s, 16)
-            w.WriteByte(Convert.ToByte(c))
+            w.WriteByte(Convert.ToByte(s, 16))
         Next
         w.Close()
         Return 1
@@ -65,7 +63,7 @@ Public Class Form1
             proc1.Start()
             ' The output is read to its end before the wait, so a full pipe can't block the tool.
             Using streamReader1 As System.IO.StreamReader = proc1.StandardOutput
-                Dim output1 As String = streamReader1.ReadToEnd()
+                streamReader1.ReadToEnd()
             End Using
             ' Each compile finishes before the next starts, so every .rco exists before the copy
             ' step.
